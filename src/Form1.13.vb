@@ -6,7 +6,7 @@ Imports System.Math
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub CopyPictureToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyPictureToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyPictureToolStripMenuItem.Click
         If Rando = True Then ToolStripButton10_Click(sender, e)
 
         Clipboard.Clear()
@@ -20,7 +20,7 @@ Partial Public Class Form1
     ''' is then put back from the saved copies. For example, a picture box 590 wide gives CopMult of
     ''' about 3.0, so xd 100 becomes about 300 and LWidth 10 becomes 30.
     ''' </summary>
-    Private Sub CopyHighResolution300DpiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyHighResolution300DpiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyHighResolution300DpiToolStripMenuItem.Click
         Dim I As Short
         Dim SizeMult As Single
         Dim CopMult As Single
@@ -138,7 +138,7 @@ Partial Public Class Form1
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub SavePictureAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SavePictureAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SavePictureAsToolStripMenuItem.Click
         Dim filename As String
         Dim myStream As FileStream
 
@@ -176,11 +176,11 @@ Partial Public Class Form1
     ''' <summary>
     ''' End stops the program at once without raising the form closing events.
     ''' </summary>
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         End
     End Sub
 
-    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         Dim R As Boolean
 
         ' R keeps the state of Rando during the save. ToolStripButton10_Click is called again
@@ -309,7 +309,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub SaveHighResolutionPictureToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveHighResolutionPictureToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveHighResolutionPictureToolStripMenuItem.Click
 
         GerarBitmapAltaRes()
 
@@ -345,7 +345,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CopyToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToolStripButton.Click
         CopyPictureToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -356,7 +356,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
         'Increase linewidth
         LWidth = CShort(LWidth * 1.2)
         ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
@@ -364,7 +364,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton13.Click
         'Decrease LineWidth
         Dim LW As Short
         LW = LWidth
@@ -378,7 +378,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub IncreaseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IncreaseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IncreaseToolStripMenuItem1.Click
         'Increase linewidth
         LWidth = CShort(LWidth * 1.2)
         ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
@@ -386,7 +386,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub DecreaseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DecreaseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecreaseToolStripMenuItem1.Click
         'Decrease LineWidth
         Dim LW As Short
         LW = LWidth
@@ -397,7 +397,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub DefaultValue10ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DefaultValue10ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultValue10ToolStripMenuItem.Click
         'Default Value
         LWidth = 10
         ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
@@ -408,7 +408,7 @@ Partial Public Class Form1
     Private Sub ToolStripTextBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub ToolStripTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ToolStripTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress
         If e.KeyChar = Chr(13) Then
             ' Val returns 0 for text that does not start with a number, so such text falls outside
             ' 3 to 59 and is ignored.
@@ -427,7 +427,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.TextChanged
         ' Each keystroke that gives a value above 2 and below 60 is applied at once. The Enter
         ' handler repeats the same step.
         If Val(ToolStripTextBox1.Text) > 2 And Val(ToolStripTextBox1.Text) < 60 Then
@@ -438,7 +438,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton20.Click
         ' ShadowDiv 1.5 and ShadowMult 1.1 go with ToolStripMenuItem7, while the next handler uses
         ' 3 and 1 with ToolStripMenuItem6. DesenhaAtSombrBase must run after they are set and
         ' before DisplayStructure.
@@ -453,7 +453,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton21.Click
         Sombrear = True
         SolidColor = False
         ShadowDiv = 3
@@ -465,7 +465,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton22.Click
         Sombrear = False
         SolidColor = True
         SolidColorToolStripMenuItem.BackColor = Color.Aquamarine
@@ -494,7 +494,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripButton18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton18.Click
         'Increase Atom Size
         IncreaseToolStripMenuItem_Click(sender, e)
     End Sub
@@ -522,19 +522,19 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripButton19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton19.Click
         DecreaseToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub IncreaseAtomSizeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IncreaseAtomSizeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IncreaseAtomSizeToolStripMenuItem.Click
         IncreaseToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub DecreaseAtomSizeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DecreaseAtomSizeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecreaseAtomSizeToolStripMenuItem.Click
         DecreaseToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub DefaultValue13ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DefaultValue13ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultValue13ToolStripMenuItem.Click
         Dim I As Integer
         AtSizMult = 0.13
 
@@ -554,7 +554,7 @@ Partial Public Class Form1
     Private Sub ToolStripTextBox2_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
     End Sub
 
-    Private Sub ToolStripTextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripTextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripTextBox2.TextChanged
         Dim I As Integer
 
         ' The text is a percentage, so 5 to 70 maps to AtSizMult 0.05 to 0.70.
@@ -573,40 +573,40 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripButton23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton23.Click
         ' The new spacing is seen only at the next DisplayStructure.
         DistSepDupla = 8
     End Sub
 
-    Private Sub ToolStripButton24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton24.Click
         DistSepTripla = 14
     End Sub
 
-    Private Sub ToolStripButton14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton14.Click
         'Decrease Double bond distance
         DistSepDupla = CInt(DistSepDupla / 1.2)
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton15.Click
         'Increase Double bond distance
         DistSepDupla = CInt(DistSepDupla * 1.2)
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton16.Click
         'Decrease  triple bond distance
         DistSepTripla = CInt(DistSepTripla / 1.2)
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton17.Click
         'Increase Triple bond distance
         DistSepTripla = CInt(DistSepTripla * 1.2)
         DisplayStructure()
     End Sub
 
-    Private Sub NumbersAndBondsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumbersAndBondsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumbersAndBondsToolStripMenuItem.Click
         ' ShowAt, LigNumb and LigSymb are set so that only one labelling mode is on, and the menu
         ' check marks are kept in step with them.
         ShowAt = False
@@ -620,7 +620,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub SymbolsAndBondsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SymbolsAndBondsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SymbolsAndBondsToolStripMenuItem1.Click
         ShowAt = False
         LigNumb = False
         LigSymb = True

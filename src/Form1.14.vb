@@ -3,13 +3,13 @@ Imports System.Math
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         AboutBox1.Show()
 
 
     End Sub
 
-    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
 
         Zoom(1 / 2)
     End Sub
@@ -50,16 +50,16 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton26_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton26_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton26.DropDownClosed
         Dim ZoomFactor As Single
         My.Application.DoEvents()
         ZoomFactor = Val(ToolStripButton26.SelectedItem) / 100
         Zoom(ZoomFactor)
     End Sub
-    Private Sub PictureBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.LostFocus
         WheelZoomFac = 0
     End Sub
-    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         If (AboutBox1.Visible Or Form2.Visible Or Form3.Visible Or Form4.Visible) Then
         Else
             PictureBox1.Focus() 'To receive MouseWheel events
@@ -90,7 +90,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub PictureBox1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PictureBox1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseWheel
 
         ' Zooming out is refused once the zoom list text reads 10 % or less.
         If e.Delta < 0 And Val(ToolStripButton26.Text) <= 10 Then
@@ -109,7 +109,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ShowDihedralAnglesAndSubstituentsTablesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowDihedralAnglesAndSubstituentsTablesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowDihedralAnglesAndSubstituentsTablesToolStripMenuItem.Click
 
         If Rando = True Then
             ToolStripButton10_Click(sender, e)
@@ -225,7 +225,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ColorizeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColorizeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ColorizeToolStripMenuItem.Click
         If Rando = True Then
             ToolStripButton10_Click(sender, e)
         End If
@@ -234,7 +234,7 @@ Partial Public Class Form1
         End If
         Form3.Show()
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim iirr As Short
         thetazerotemp = thetazero
         thetazero = Pi / 20
@@ -266,7 +266,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Dim SelectACIS1, Temp As Boolean
         ' Rando is suspended while the dialog is open. It is restarted through ToolStripButton10
         ' only after a file name is chosen.

@@ -349,17 +349,17 @@ Partial Public Class Form1
         Next NS1
     End Sub
 
-    Private Sub OpenToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenToolStripButton.Click
         OpenToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         If Rando = True Then ToolStripButton10_Click(sender, e)
         Form2.Show()
         Form2.Activate()
     End Sub
 
-    Private Sub ToolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         If CrossHair = True Then
             CrossHair = False
         Else
@@ -368,7 +368,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
         If DispN = True Then
             DispN = False
             ShowAtomNumbersInAdditionToolStripMenuItem.Checked = False
@@ -385,7 +385,7 @@ Partial Public Class Form1
 
 #Region "Girando "
 
-    Private Sub ToolStripButton4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton4.MouseDown
         ' Shift is 65536, so Key is 1 only when Shift alone is held.
         Dim Key As Short = Control.ModifierKeys \ 65536
         Delay = 0
@@ -406,7 +406,7 @@ Partial Public Class Form1
         RotXY(-1)
     End Sub
 
-    Private Sub ToolStripButton4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton4.MouseUp
         Dim Key As Short = Control.ModifierKeys \ 65536
         Timer3.Enabled = False
         Timer4.Enabled = False
@@ -418,7 +418,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton5.MouseDown
         Dim Key As Short = Control.ModifierKeys \ 65536
         Delay = 0
         Timer4.Enabled = True
@@ -433,7 +433,7 @@ Partial Public Class Form1
         RotXY(1)
     End Sub
 
-    Private Sub ToolStripButton5_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton5_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton5.MouseUp
         Dim Key As Short = Control.ModifierKeys \ 65536
         Timer3.Enabled = False
         Timer4.Enabled = False
@@ -444,7 +444,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton6.MouseDown
         Dim Key As Short = Control.ModifierKeys \ 65536
         Delay = 0
         Timer4.Enabled = True
@@ -459,7 +459,7 @@ Partial Public Class Form1
         RotXZ(1)
     End Sub
 
-    Private Sub ToolStripButton6_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton6_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton6.MouseUp
         Dim Key As Short = Control.ModifierKeys \ 65536
         Timer3.Enabled = False
         Timer4.Enabled = False
@@ -470,7 +470,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton7.MouseDown
         Dim Key As Short = Control.ModifierKeys \ 65536
         Delay = 0
         Timer4.Enabled = True
@@ -486,7 +486,7 @@ Partial Public Class Form1
         RotXZ(-1)
     End Sub
 
-    Private Sub ToolStripButton7_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton7_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton7.MouseUp
         Dim Key As Short = Control.ModifierKeys \ 65536
         Timer3.Enabled = False
         Timer4.Enabled = False
@@ -498,7 +498,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton8.MouseDown
         Dim Key As Short = Control.ModifierKeys \ 65536
         Delay = 0
         Timer4.Enabled = True
@@ -513,7 +513,7 @@ Partial Public Class Form1
         RotYZ(-1)
     End Sub
 
-    Private Sub ToolStripButton8_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton8_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton8.MouseUp
         Dim Key As Short = Control.ModifierKeys \ 65536
         Timer3.Enabled = False
         Timer4.Enabled = False
@@ -524,7 +524,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton9_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton9_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton9.MouseDown
         Dim Key As Short = Control.ModifierKeys \ 65536
         Delay = 0
         Timer4.Enabled = True
@@ -539,7 +539,7 @@ Partial Public Class Form1
         RotYZ(1)
     End Sub
 
-    Private Sub ToolStripButton9_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToolStripButton9_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripButton9.MouseUp
         Dim Key As Short = Control.ModifierKeys \ 65536
         Timer3.Enabled = False
         Timer4.Enabled = False

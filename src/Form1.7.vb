@@ -3,19 +3,19 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
         Dim Count As Short
         ' Each tick swaps the marked atoms between index 17 and the types saved in OldIndexType,
         ' so they alternate between the two looks on every tick.
         If CorDaVezAntiga = True Then
             CorDaVezAntiga = False
             For Count = 1 To CountAtomsMarked
-                IndexType(AtomMarked(Count)) = 17
+                ImgDatIndex(AtomMarked(Count)) = 17
             Next
         Else
             CorDaVezAntiga = True
             For Count = 1 To CountAtomsMarked
-                IndexType(AtomMarked(Count)) = OldIndexType(AtomMarked(Count))
+                ImgDatIndex(AtomMarked(Count)) = OldIndexType(AtomMarked(Count))
             Next
         End If
         ' No redraw here while random rotation is running.
@@ -25,7 +25,7 @@ Partial Public Class Form1
     Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
         ' The button caption holds the mode, so the text "Rand" must match exactly for the toggle
         ' to work.
         If ToolStripButton10.Text = "Rand" Then
@@ -43,7 +43,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Label9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label9.Click
         ' BackColor is set first because Clear below reads it. The clear stops the old background
         ' from staying in MainBitmap.
         PictureBox1.BackColor = Label9.BackColor
@@ -52,111 +52,111 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub Label11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label11.Click
         PictureBox1.BackColor = Label11.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label12.Click
         PictureBox1.BackColor = Label12.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label13.Click
         PictureBox1.BackColor = Label13.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label14.Click
         PictureBox1.BackColor = Label14.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label15.Click
         PictureBox1.BackColor = Label15.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label16.Click
         PictureBox1.BackColor = Label16.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label17.Click
         PictureBox1.BackColor = Label17.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label18.Click
         PictureBox1.BackColor = Label18.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label19.Click
         PictureBox1.BackColor = Label19.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label20.Click
         PictureBox1.BackColor = Label20.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label21.Click
         PictureBox1.BackColor = Label21.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label22.Click
         PictureBox1.BackColor = Label22.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label23.Click
         PictureBox1.BackColor = Label23.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
-    Private Sub Label24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label24.Click
         PictureBox1.BackColor = Label24.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Label25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label25.Click
         PictureBox1.BackColor = Label25.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
         DisplayStructure()
     End Sub
 
-    Private Sub Timer2_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer2_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         ' A count from 1 to 9 keeps the current axis and run length. A new axis and a new run
         ' length are drawn only when the count is outside 1 to 9 and has reached the length stored
         ' in Label100.
@@ -201,7 +201,7 @@ Partial Public Class Form1
         Loop
     End Sub
 
-    Private Sub Timer4_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer4_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         ' Delay must be set back to below 2 before Timer4 is enabled again. Otherwise the count
         ' climbs past 2 and Timer3 is never started.
         Delay += 1
@@ -212,7 +212,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Timer3_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer3_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         ' IndTim picks the axis pair and direction: 0 and 1 are XY, 2 and 3 are XZ, 4 and 5 are
         ' YZ. Any other value leaves the structure still.
         If IndTim = 0 Then
@@ -239,7 +239,7 @@ Partial Public Class Form1
     Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub ShowAtomNumbersInAdditionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowAtomNumbersInAdditionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowAtomNumbersInAdditionToolStripMenuItem.Click
         ' The flag and the menu check mark are kept in step before the redraw.
         If DispN = True Then
             DispN = False
@@ -251,7 +251,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub BondsOnlyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BondsOnlyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BondsOnlyToolStripMenuItem.Click
         ' Bonds only, atoms, numbers and symbols act as one choice. Each handler sets the flags
         ' and exactly one check mark.
         ShowAt = False
@@ -310,7 +310,7 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim grOne(13) As Graphics
         Dim TamAt(13) As Integer
 
@@ -354,7 +354,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
         Sombrear = True
         SolidColor = False
         ' This shaded preset uses ShadowDiv 1.5 and ShadowMult 1.1. ToolStripMenuItem6 uses 3 and
@@ -372,7 +372,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         Sombrear = True
         SolidColor = False
         ShadowDiv = 3
@@ -384,7 +384,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub SolidColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SolidColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SolidColorToolStripMenuItem.Click
         Sombrear = False
         SolidColor = True
         SolidColorToolStripMenuItem.BackColor = Color.Aquamarine
@@ -432,7 +432,7 @@ Partial Public Class Form1
         Next
 
     End Sub
-    Private Sub ShowAtomsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowAtomsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowAtomsToolStripMenuItem.Click
         ShowAt = True
         LigNumb = False
         LigSymb = False
@@ -443,7 +443,7 @@ Partial Public Class Form1
         DisplayStructure()
     End Sub
 
-    Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
         ' Calling the toggle while Rando is True always switches random rotation off before the
         ' coordinates are reset.
         If Rando = True Then ToolStripButton10_Click(sender, e)

@@ -129,7 +129,7 @@ Partial Public Class Form1
         FileClose(1)
     End Sub
 
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         Dim RandoBef As Boolean
         RandoBef = Rando
         ' Animation is stopped while the dialog is open, and the earlier state is kept in

@@ -1,0 +1,53 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The program's default form instances belong to the thread that makes them, so every test runs
+''' its steps on one thread of its own, where Form1 is shown once and loads the built-in structure.
+''' </summary>
+Module Janela
+    Private ReadOnly Fila As New BlockingCollection(Of Action)
+    Private Fio As Thread
+
+    Sub NaJanela(ByVal Passo As Action)
+        If Fio Is Nothing Then
+            Fio = New Thread(Sub()
+                                 For Each a In Fila.GetConsumingEnumerable()
+                                     a()
+                                 Next
+                             End Sub)
+            Fio.IsBackground = True
+            Fio.SetApartmentState(ApartmentState.STA)
+            Fio.Start()
+        End If
+        Dim Erro As Exception = Nothing
+        Dim Feito As New ManualResetEventSlim()
+        Fila.Add(Sub()
+                     Try
+                         If Not F.Visible Then F.Show()
+                         Passo()
+                     Catch ex As Exception
+                         Erro = ex
+                     End Try
+                     Feito.Set()
+                 End Sub)
+        Feito.Wait()
+        If Erro IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Erro).Throw()
+    End Sub
+
+    ReadOnly Property F As WindowsApplication1.Form1
+        Get
+            Return WindowsApplication1.My.MyProject.Forms.Form1
+        End Get
+    End Property
+
+    ''' <summary>A private field of Form1, such as xd or LWidth.</summary>
+    Function Campo(ByVal Nome As String) As Object
+        Return GetType(WindowsApplication1.Form1).GetField(Nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
+    End Function
+End Module
