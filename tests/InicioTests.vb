@@ -6,6 +6,9 @@ Public Class InicioTests
     <Fact>
     Sub StartLoadsBuiltInStructureDrawnAndTabled()
         NaJanela(Sub()
+                     ' A new default instance loads again, whatever the other tests did.
+                     F.Close()
+                     F.Show()
                      Assert.Equal(47, NAtom)
                      Dim T = Global.WindowsApplication1.My.MyProject.Forms.Form2
                      Assert.Equal(47, T.DataGridView1.Rows.Count)

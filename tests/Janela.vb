@@ -51,3 +51,33 @@ Module Janela
         Return GetType(WindowsApplication1.Form1).GetField(Nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
     End Function
 End Module
+
+Module Ajudas
+    Sub Definir(ByVal Nome As String, ByVal Valor As Object)
+        GetType(WindowsApplication1.Form1).GetField(Nome, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(F, Valor)
+    End Sub
+
+    ''' <summary>Loads the built-in structure again, as the start does.</summary>
+    Sub Reiniciar()
+        Definir("FromDmx", True)
+        F.CarregarEstruturaInicialGoyaComCores()
+        F.PrepDispStrucAntiga()
+        F.DihAngleMud()
+        F.DesenhaAtSombrBase()
+        F.DisplayStructure()
+    End Sub
+
+    Function Temp(ByVal Nome As String) As String
+        Return System.IO.Path.Combine(System.IO.Path.GetTempPath(), Nome)
+    End Function
+End Module
+
+Module Botoes
+    ''' <summary>Presses and lets go a tool bar button, as a mouse does.</summary>
+    Sub Premir(ByVal Botao As ToolStripItem, Optional ByVal Qual As MouseButtons = MouseButtons.Left)
+        Dim Args As New MouseEventArgs(Qual, 1, 0, 0, 0)
+        For Each Evento In {"OnMouseDown", "OnMouseUp"}
+            GetType(ToolStripItem).GetMethod(Evento, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Botao, {Args})
+        Next
+    End Sub
+End Module
