@@ -242,6 +242,8 @@ Partial Public Class Form1
         Rando = False
         ' Rotates in the XY plane until atoms 1 and 2 share x. On an overshoot the step is undone
         ' and halved, starting from Pi/20. This needs at least two atoms.
+        ' The steps approach from atom 1 left of atom 2, so from the other side half a turn comes first.
+        If xd(1) > xd(2) Then thetazero = Pi : RotXY(1) : thetazero = Pi / 20
         Do Until Abs(xd(1) - xd(2)) < 0.0001
             iirr = -1
             RotXY(iirr)

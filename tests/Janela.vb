@@ -73,11 +73,25 @@ Module Ajudas
 End Module
 
 Module Botoes
+    ''' <summary>Raises an event of a control as Windows Forms does, through its protected On... method.</summary>
+    Sub Disparar(ByVal Alvo As Object, ByVal Metodo As String, ByVal Args As EventArgs)
+        Alvo.GetType().GetMethod(Metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Alvo, {Args})
+    End Sub
+
     ''' <summary>Presses and lets go a tool bar button, as a mouse does.</summary>
     Sub Premir(ByVal Botao As ToolStripItem, Optional ByVal Qual As MouseButtons = MouseButtons.Left)
         Dim Args As New MouseEventArgs(Qual, 1, 0, 0, 0)
-        For Each Evento In {"OnMouseDown", "OnMouseUp"}
-            GetType(ToolStripItem).GetMethod(Evento, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Botao, {Args})
-        Next
+        Disparar(Botao, "OnMouseDown", Args)
+        Disparar(Botao, "OnMouseUp", Args)
     End Sub
+
+    ''' <summary>A fingerprint of the drawn picture.</summary>
+    Function Retrato() As Long
+        Retrato = 17
+        For x = 0 To WindowsApplication1.MainBitmap.Width - 1 Step 3
+            For y = 0 To WindowsApplication1.MainBitmap.Height - 1 Step 3
+                Retrato = (Retrato * 31 + WindowsApplication1.MainBitmap.GetPixel(x, y).ToArgb()) Mod 1000000007
+            Next
+        Next
+    End Function
 End Module

@@ -1,0 +1,128 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports WindowsApplication1
+
+Public Class GiroTests
+
+    Private Function Tela(ByVal Nome As String) As Single()
+        Return CType(CType(Campo(Nome), Single()).Clone(), Single())
+    End Function
+
+    Private Function Distancia(ByVal a As Integer, ByVal b As Integer) As Double
+        Dim x = Tela("xd"), y = Tela("yd"), z = Tela("zd")
+        Return Math.Sqrt((x(a) - x(b)) ^ 2 + (y(a) - y(b)) ^ 2 + (z(a) - z(b)) ^ 2)
+    End Function
+
+    <Fact>
+    Sub EachTurnButtonTurnsInItsPlaneAndKeepsDistances()
+        NaJanela(Sub()
+                     Reiniciar()
+                     Dim D12 = Distancia(1, 2)
+                     ' The axis each pair keeps still: z for the picture's plane, y for the vertical, x for the horizontal.
+                     For Each Par In {({F.ToolStripButton4, F.ToolStripButton5}, "zd"), ({F.ToolStripButton6, F.ToolStripButton7}, "yd"), ({F.ToolStripButton8, F.ToolStripButton9}, "xd")}
+                         For Each Botao In Par.Item1
+                             Dim Antes = {Tela("xd"), Tela("yd"), Tela("zd")}
+                             Premir(Botao)
+                             Assert.Equal(Antes({"xd", "yd", "zd"}.ToList().IndexOf(Par.Item2))(3), Tela(Par.Item2)(3), 3)
+                             Assert.Equal(2, {"xd", "yd", "zd"}.Where(Function(n, k) Math.Abs(Antes(k)(3) - Tela(n)(3)) > 0.5).Count())
+                             Assert.Equal(D12, Distancia(1, 2), 2)
+                         Next
+                     Next
+                     Dim x3 = Tela("xd")(3)
+                     Premir(F.ToolStripButton6)
+                     Dim Passo = Math.Abs(Tela("xd")(3) - x3)
+                     Premir(F.ToolStripButton7, MouseButtons.Right)
+                     Assert.InRange(Math.Abs(Tela("xd")(3) - x3), Passo * 0.6, Passo * 0.9)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub DraggingInThePictureTurns()
+        NaJanela(Sub()
+                     Reiniciar()
+                     Dim D12 = Distancia(1, 2), Antes = Tela("xd")
+                     Disparar(F.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 300, 300, 0))
+                     Assert.Equal(Antes, Tela("xd"))
+                     Disparar(F.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 330, 300, 0))
+                     Assert.NotEqual(Antes(3), Tela("xd")(3))
+                     Assert.Equal(D12, Distancia(1, 2), 2)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub RandomTurningTurnsUntilStopped()
+        NaJanela(Sub()
+                     Reiniciar()
+                     Dim Antes = Tela("xd")
+                     Dim Parar As New Timer With {.Interval = 800, .Enabled = True}
+                     AddHandler Parar.Tick, Sub()
+                                                Parar.Enabled = False
+                                                F.ToolStripButton10.PerformClick()
+                                            End Sub
+                     F.ToolStripButton10.PerformClick()
+                     Assert.Equal("Stop", F.ToolStripButton10.Text)
+                     Dim Fim = Now.AddSeconds(10)
+                     While F.ToolStripButton10.Text = "Stop" And Now < Fim
+                         Application.DoEvents()
+                     End While
+                     Parar.Dispose()
+                     Assert.Equal("Rand", F.ToolStripButton10.Text)
+                     Assert.False(F.Timer2.Enabled)
+                     Assert.True(Val(F.Label101.Text) > 0)
+                     Assert.NotEqual(Antes(3), Tela("xd")(3))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub ZoomScalesAboutTheCentre()
+        NaJanela(Sub()
+                     Reiniciar()
+                     F.ToolStripButton26.SelectedIndex = 3
+                     Disparar(F.ToolStripButton26, "OnDropDownClosed", EventArgs.Empty)
+                     Dim Cheio = Distancia(1, 2)
+                     Dim x = Tela("xd").Skip(1)
+                     Assert.Equal(295, (x.Min() + x.Max()) / 2, 1)
+                     F.ToolStripMenuItem3.PerformClick()
+                     Assert.Equal(Cheio / 2, Distancia(1, 2), 2)
+                     x = Tela("xd").Skip(1)
+                     Assert.Equal(295, (x.Min() + x.Max()) / 2, 1)
+                     Disparar(F.PictureBox1, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
+                     Assert.Equal(Cheio * 1.05, Distancia(1, 2), 2)
+                     Assert.Equal(105, Val(F.ToolStripButton26.Text), 3)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub ResetPutsBackTheStartView()
+        NaJanela(Sub()
+                     Reiniciar()
+                     Dim Inicio = Tela("yd")
+                     Premir(F.ToolStripButton8)
+                     Assert.NotEqual(Inicio(3), Tela("yd")(3))
+                     F.ToolStripButton11.PerformClick()
+                     Assert.Equal(Inicio, Tela("yd"))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub AlignGivesAtomsOneAndTwoTheSameX()
+        NaJanela(Sub()
+                     Reiniciar()
+                     F.Button2.PerformClick()
+                     Assert.True(Math.Abs(Tela("xd")(1) - Tela("xd")(2)) < 0.0001)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub CrosshairMarksTheCentre()
+        NaJanela(Sub()
+                     Reiniciar()
+                     Dim Branco = Drawing.Color.White.ToArgb()
+                     F.ToolStripButton2.PerformClick()
+                     Assert.NotEqual(Branco, MainBitmap.GetPixel(295, 2).ToArgb())
+                     F.ToolStripButton2.PerformClick()
+                     Assert.Equal(Branco, MainBitmap.GetPixel(295, 2).ToArgb())
+                 End Sub)
+    End Sub
+
+End Class
