@@ -96,6 +96,7 @@ Partial Class Form2
         '
         'ListBox4
         '
+        Me.ListBox4.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
         Me.ListBox4.FormattingEnabled = True
         Me.ListBox4.Location = New System.Drawing.Point(8, 456)
         Me.ListBox4.Name = "ListBox4"

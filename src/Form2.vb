@@ -11,4 +11,13 @@ Public Class Form2
         End If
     End Sub
 
+    ''' <summary>
+    ''' ListBox4 takes some thousand lines for each structure. Drawn here, its lines are not all
+    ''' measured again at each one added, which under Mono kept a load busy for many seconds.
+    ''' </summary>
+    Private Sub ListBox4_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles ListBox4.DrawItem
+        e.DrawBackground()
+        If e.Index >= 0 Then TextRenderer.DrawText(e.Graphics, CStr(ListBox4.Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.Left)
+    End Sub
+
 End Class

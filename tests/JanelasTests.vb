@@ -22,8 +22,7 @@ Public Class JanelasTests
                      Assert.False(Forms.Form2.Visible)
                      F.ShowDihedralAnglesAndSubstituentsTablesToolStripMenuItem.PerformClick()
                      Assert.Equal(47, Forms.Form2.DataGridView1.Rows.Count)
-                     ' Under Mono a listing that has a window is slow to fill, so the next loads get a new one.
-                     Forms.Form2.Dispose()
+                     Forms.Form2.Hide()
                  End Sub)
     End Sub
 
