@@ -87,6 +87,10 @@ Partial Public Class Form1
             RotYZ(-1)
             Yinic = e.Y
             thetazero = thetazerotemp
+        Else
+            ' Without a button held the place is only noted, so a drag starts from where it begins.
+            Xinic = e.X
+            Yinic = e.Y
         End If
 
     End Sub

@@ -245,6 +245,8 @@ Partial Public Class Form1
                     t = CSng(DistSepDupla)
                     w = CSng(-Math.Sqrt((t ^ 2) / (1 + (mDB ^ 2))))
                     e = CSng(w * mDB)
+                    ' A bond level on screen has no finite slope (w * mDB gives NaN); its lines go above and below it.
+                    If Aa1 = yss Then w = 0 : e = t
                     ' se atraz do átomo
                     If ShowAt = True Then
                         If terc <= A3 Then
@@ -346,6 +348,8 @@ Partial Public Class Form1
                     t = CSng(DistSepTripla)
                     w = CSng(-Math.Sqrt((t ^ 2) / (1 + (mDB ^ 2))))
                     e = CSng(w * mDB)
+                    ' A bond level on screen has no finite slope (w * mDB gives NaN); its lines go above and below it.
+                    If Aa1 = yss Then w = 0 : e = t
                     ' se atraz do átomo
                     If ShowAt = True Then
                         If terc <= A3 Then

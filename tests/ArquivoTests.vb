@@ -69,6 +69,11 @@ Public Class ArquivoTests
                      Assert.Equal(1, NSB(3)) : Assert.Equal(0, NDB(3))
                      Assert.Equal(4, CInt(Campo("ntda")))
                      Assert.Equal(4, Global.WindowsApplication1.My.MyProject.Forms.Form2.DataGridView2.Rows.Count)
+                     ' The double bond lies level on screen; its two lines are drawn above and below the middle.
+                     Dim xd = CType(Campo("xd"), Single()), yd = CType(Campo("yd"), Single())
+                     Dim Fundo = F.PictureBox1.BackColor.ToArgb(), xm = CInt((xd(1) + xd(2)) / 2)
+                     Assert.NotEqual(Fundo, MainBitmap.GetPixel(xm, CInt(yd(1)) - DistSepDupla).ToArgb())
+                     Assert.NotEqual(Fundo, MainBitmap.GetPixel(xm, CInt(yd(1)) + DistSepDupla).ToArgb())
                  End Sub)
     End Sub
 

@@ -28,6 +28,17 @@ Public Class GiroTests
                              Assert.Equal(D12, Distancia(1, 2), 2)
                          Next
                      Next
+                     ' Held, the button goes on turning.
+                     Dim Visto As New HashSet(Of Single)
+                     Disparar(F.ToolStripButton4, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                     Dim Fim = Now.AddSeconds(1)
+                     While Now < Fim
+                         Application.DoEvents()
+                         Visto.Add(Tela("xd")(3))
+                     End While
+                     Disparar(F.ToolStripButton4, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                     Assert.True(Visto.Count > 3)
+                     Assert.False(F.Timer3.Enabled)
                      Dim x3 = Tela("xd")(3)
                      Premir(F.ToolStripButton6)
                      Dim Passo = Math.Abs(Tela("xd")(3) - x3)
@@ -37,14 +48,16 @@ Public Class GiroTests
     End Sub
 
     <Fact>
-    Sub DraggingInThePictureTurns()
+    Sub DraggingInThePictureTurnsByTheDistanceDragged()
         NaJanela(Sub()
                      Reiniciar()
-                     Dim D12 = Distancia(1, 2), Antes = Tela("xd")
+                     Dim D12 = Distancia(1, 2), x = Tela("xd"), z = Tela("zd")
                      Disparar(F.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 300, 300, 0))
-                     Assert.Equal(Antes, Tela("xd"))
+                     Assert.Equal(x, Tela("xd"))
+                     ' 30 pixels to the right turn 0.3 rad about the vertical.
                      Disparar(F.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 330, 300, 0))
-                     Assert.NotEqual(Antes(3), Tela("xd")(3))
+                     Dim Giro = Math.Atan2(Tela("zd")(3) - 295, Tela("xd")(3) - 295) - Math.Atan2(z(3) - 295, x(3) - 295)
+                     Assert.Equal(0.3, Math.Abs(Giro), 3)
                      Assert.Equal(D12, Distancia(1, 2), 2)
                  End Sub)
     End Sub
@@ -53,7 +66,7 @@ Public Class GiroTests
     Sub RandomTurningTurnsUntilStopped()
         NaJanela(Sub()
                      Reiniciar()
-                     Dim Antes = Tela("xd")
+                     Dim Antes = Tela("xd")(3) + Tela("yd")(3) + Tela("zd")(3)
                      Dim Parar As New Timer With {.Interval = 800, .Enabled = True}
                      AddHandler Parar.Tick, Sub()
                                                 Parar.Enabled = False
@@ -69,7 +82,7 @@ Public Class GiroTests
                      Assert.Equal("Rand", F.ToolStripButton10.Text)
                      Assert.False(F.Timer2.Enabled)
                      Assert.True(Val(F.Label101.Text) > 0)
-                     Assert.NotEqual(Antes(3), Tela("xd")(3))
+                     Assert.NotEqual(Antes, Tela("xd")(3) + Tela("yd")(3) + Tela("zd")(3))
                  End Sub)
     End Sub
 
