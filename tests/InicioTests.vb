@@ -13,7 +13,7 @@ Public Class InicioTests
                      Dim T = Global.WindowsApplication1.My.MyProject.Forms.Form2
                      Assert.Equal(47, T.DataGridView1.Rows.Count)
                      Assert.Equal("C", T.DataGridView1.Rows(0).Cells(1).Value)
-                     Assert.True(T.DataGridView2.Rows.Count > 0)
+                     Assert.Equal(126, T.DataGridView2.Rows.Count)
                      Dim Fundo = F.PictureBox1.BackColor.ToArgb()
                      Dim Desenhados = 0
                      For x = 0 To MainBitmap.Width - 1 Step 5
