@@ -93,21 +93,26 @@ Partial Public Class Form1
     ''' is in the older layout; any other file as MMX through LerData2.
     ''' </summary>
     Sub AbrirEstrutura()
-        If LCase(System.IO.Path.GetExtension(OpenFileDialog1.FileName)) = ".dmx" Then
-            FromDmx = True
-            Try
-                OpenMydmx2()
-            Catch ex As Exception
-                ' The older layout has no blink fields and may use decimal commas.
-                FileClose(1)
-                OpenMydmx()
-            End Try
-            PrepDispStrucAntiga()
-            DihAngleMud()
-        Else
-            FromDmx = False
-            LerData2()
-        End If
+        Try
+            If LCase(System.IO.Path.GetExtension(OpenFileDialog1.FileName)) = ".dmx" Then
+                FromDmx = True
+                Try
+                    OpenMydmx2()
+                Catch ex As Exception
+                    ' The older layout has no blink fields and may use decimal commas.
+                    FileClose(1)
+                    OpenMydmx()
+                End Try
+                PrepDispStrucAntiga()
+                DihAngleMud()
+            Else
+                FromDmx = False
+                LerData2()
+            End If
+        Finally
+            ' A file that ends too soon leaves file 1 closed for the next open or save.
+            FileClose(1)
+        End Try
         DesenhaAtSombrBase()
         DisplayStructure()
     End Sub

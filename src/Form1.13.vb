@@ -25,6 +25,7 @@ Partial Public Class Form1
         Dim SizeMult As Single
         Dim CopMult As Single
 
+        If CpyHRBitmap IsNot Nothing Then CpyHRBitmap.Dispose()
         CpyHRBitmap = New Bitmap(1772, 1772)
 
         Me.Cursor = Cursors.WaitCursor
@@ -92,6 +93,7 @@ Partial Public Class Form1
         Dim SizeMult As Single
         Dim CopMult As Single
 
+        If CpyHRBitmap IsNot Nothing Then CpyHRBitmap.Dispose()
         CpyHRBitmap = New Bitmap(1772, 1772)
 
         Me.Cursor = Cursors.WaitCursor
@@ -156,7 +158,8 @@ Partial Public Class Form1
 
             myStream = CType(SaveFileDialog1.OpenFile(), FileStream)
 
-            ' The image format follows the filter chosen in the dialog, not the extension typed.
+            ' The image format follows the filter chosen in the dialog, not the extension typed;
+            ' only under All files does the extension give it.
             Select Case SaveFileDialog1.FilterIndex
                 Case 1
                     MainBitmap.Save(myStream, System.Drawing.Imaging.ImageFormat.Bmp)
@@ -166,12 +169,30 @@ Partial Public Class Form1
                     MainBitmap.Save(myStream, System.Drawing.Imaging.ImageFormat.Png)
                 Case 4
                     MainBitmap.Save(myStream, System.Drawing.Imaging.ImageFormat.Tiff)
+                Case Else
+                    MainBitmap.Save(myStream, FormatoDaExtensao(filename))
             End Select
 
             myStream.Close()
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' The picture format that a file name's extension names, for the All files filter of the picture
+    ''' dialogs; bitmap, the first filter's format, for any other extension.
+    ''' </summary>
+    Private Function FormatoDaExtensao(ByVal filename As String) As System.Drawing.Imaging.ImageFormat
+        Select Case LCase(Path.GetExtension(filename))
+            Case ".jpg", ".jpeg"
+                Return System.Drawing.Imaging.ImageFormat.Jpeg
+            Case ".png"
+                Return System.Drawing.Imaging.ImageFormat.Png
+            Case ".tif", ".tiff"
+                Return System.Drawing.Imaging.ImageFormat.Tiff
+        End Select
+        Return System.Drawing.Imaging.ImageFormat.Bmp
+    End Function
 
     ''' <summary>
     ''' End stops the program at once without raising the form closing events.
@@ -183,20 +204,21 @@ Partial Public Class Form1
     Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         Dim R As Boolean
 
-        ' R keeps the state of Rando during the save. ToolStripButton10_Click is called again
-        ' afterwards only when Rando was on and a file name was chosen.
+        ' R keeps the state of Rando during the save. ToolStripButton10_Click stops it before the
+        ' dialog and is called again afterwards when Rando was on, whether a file name was chosen
+        ' or the dialog cancelled.
         R = Rando
-        If Rando = True Then Rando = False
+        If Rando = True Then ToolStripButton10_Click(sender, e)
 
         SaveFileDialog1.Filter = "Text files (*.txt)|*.txt|Files from this program (*.dmx)|*.dmx|All files (*.*)|*.*" 'Set the filter
         SaveFileDialog1.FilterIndex = 2 'Set the initial filter to *.dmx
         SaveFileDialog1.FileName = "" 'Initialize FileName
         SaveFileDialog1.ShowDialog() 'Display the Save Dialog
         If Not SaveFileDialog1.FileName = "" Then 'Proceed if the ok button is clicked.
-            SaveFileDialog1.InitialDirectory = SaveFileDialog1.RestoreDirectory
+            SaveFileDialog1.InitialDirectory = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
             SaveCurrentStructW()
-            If R = True Then ToolStripButton10_Click(sender, e)
         End If
+        If R = True Then ToolStripButton10_Click(sender, e)
 
     End Sub
 
@@ -338,6 +360,8 @@ Partial Public Class Form1
                     CpyHRBitmap.Save(myStream, System.Drawing.Imaging.ImageFormat.Png)
                 Case 4
                     CpyHRBitmap.Save(myStream, System.Drawing.Imaging.ImageFormat.Tiff)
+                Case Else
+                    CpyHRBitmap.Save(myStream, FormatoDaExtensao(filename))
             End Select
 
             myStream.Close()
@@ -590,7 +614,7 @@ Partial Public Class Form1
 
     Private Sub ToolStripButton15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton15.Click
         'Increase Double bond distance
-        DistSepDupla = CInt(DistSepDupla * 1.2)
+        DistSepDupla = Math.Max(DistSepDupla + 1, CInt(DistSepDupla * 1.2))
         DisplayStructure()
     End Sub
 
@@ -602,7 +626,7 @@ Partial Public Class Form1
 
     Private Sub ToolStripButton17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton17.Click
         'Increase Triple bond distance
-        DistSepTripla = CInt(DistSepTripla * 1.2)
+        DistSepTripla = Math.Max(DistSepTripla + 1, CInt(DistSepTripla * 1.2))
         DisplayStructure()
     End Sub
 

@@ -29,10 +29,10 @@ Partial Public Class Form1
         ' ZoomFactor must be non-zero, because the next call divides by MultXYZ. Example: width
         ' 400, maxL 10 and factor 1 give MultXYZ = 0.7 * 400 / 10 = 28.
         MultXYZ = ZoomFactor * 0.7 * PictureBox1.Width / maxL
-        ' All three offsets use the width, which centres the bounding box in a square of side
-        ' PictureBox1.Width.
+        ' x and z use the width and y the height, as the turning centre does, which centres the
+        ' bounding box in the picture.
         DispAdd(1) = PictureBox1.Width / 2 - MultXYZ * (xmin + xmax) / 2
-        DispAdd(2) = PictureBox1.Width / 2 - MultXYZ * (ymin + ymax) / 2
+        DispAdd(2) = PictureBox1.Height / 2 - MultXYZ * (ymin + ymax) / 2
         DispAdd(3) = PictureBox1.Width / 2 - MultXYZ * (zmin + zmax) / 2
         For i = 1 To NAtom
             xd(i) = xnew(i) * MultXYZ + DispAdd(1)
@@ -275,11 +275,11 @@ Partial Public Class Form1
     Private Sub ToolStripMenuItem2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Dim SelectACIS1, Temp As Boolean
         ' Rando is suspended while the dialog is open. It is restarted through ToolStripButton10
-        ' only after a file name is chosen.
+        ' once the dialog closes, whether a file name was chosen or not.
         SelectACIS1 = Rando
         Temp = Rando
         If Temp = True Then
-            Rando = False
+            ToolStripButton10_Click(sender, e)
         End If
 
         SaveFileDialog1.Filter = "Text files (*.txt)|*.txt|Files from this program (*.dmx)|*.dmx|All files (*.*)|*.*"
@@ -290,8 +290,8 @@ Partial Public Class Form1
             'update current directory in SaveFileDialog1
             SaveFileDialog1.InitialDirectory = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
             SaveStructCEI()
-            If SelectACIS1 Then ToolStripButton10_Click(sender, e)
         End If
+        If SelectACIS1 Then ToolStripButton10_Click(sender, e)
     End Sub
 
 End Class

@@ -142,5 +142,6 @@ Partial Public Class Form1
         cei.WriteLine("RadOther = " & RadOther)
 
         cei.WriteLine("NAtomBlink = " & NAtomBlink)
+        cei.Close()
     End Sub
 End Class

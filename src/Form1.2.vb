@@ -207,10 +207,10 @@ Continua:
         Else
             ' The largest extent on any axis is scaled to 70% of the picture width.
             MultXYZ = 0.7 * PictureBox1.Width / maxL
-' This centres the middle of the bounding box at half the picture width on all three axes.
+' This centres the middle of the bounding box at half the picture width, y at half its height.
 ' Example: width 400, MultXYZ 20, xmin -3 and xmax 5 give DispAdd(1) = 200 - 20*1 = 180.
 L2:         DispAdd(1) = PictureBox1.Width / 2 - MultXYZ * (xmin + xmax) / 2
-            DispAdd(2) = PictureBox1.Width / 2 - MultXYZ * (ymin + ymax) / 2
+            DispAdd(2) = PictureBox1.Height / 2 - MultXYZ * (ymin + ymax) / 2
             DispAdd(3) = PictureBox1.Width / 2 - MultXYZ * (zmin + zmax) / 2
             For i = 1 To NAtom
                 xd(i) = xc(i) * MultXYZ + DispAdd(1)

@@ -16,9 +16,9 @@ Partial Public Class Form1
 
 adjust:
 
-        ' This maps the coordinate midpoint to half the width.
+        ' This maps the coordinate midpoint to half the width, and y's to half the height.
         DispAdd(1) = PictureBox1.Width / 2 - MultXYZ * (xmin + xmax) / 2
-        DispAdd(2) = PictureBox1.Width / 2 - MultXYZ * (ymin + ymax) / 2
+        DispAdd(2) = PictureBox1.Height / 2 - MultXYZ * (ymin + ymax) / 2
         DispAdd(3) = PictureBox1.Width / 2 - MultXYZ * (zmin + zmax) / 2
 
         For i As Integer = 1 To NAtom Step 1

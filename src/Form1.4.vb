@@ -166,7 +166,7 @@ Partial Public Class Form1
                         ' Moves the start point from the centre to the edge of this atom's sphere
                         ' along the bond, so the line is not painted over its own sphere.
                         Dim B4 As Double = Aa1 - Rad(ZO(at)) * Math.Sin(angB1)
-                        If angB1 = 0.7853981633974475 Then B4 = Aa1 + Rad(ZO(at))
+                        If angB1 = 0.7853981633974475 Then B4 = Aa1 + Math.Sign(yss - Aa1) * Rad(ZO(at))
                         Dim angB2 As Double
                         ' When xcc equals A1, the fallback for angB2 has no effect, because B3 is
                         ' then set to A1.
@@ -260,7 +260,7 @@ Partial Public Class Form1
                                 angB1 = Math.Atan((Aa1 - yss) / distanciaDoCentro)
                             End If
                             Dim B4 As Double = Aa1 - Rad(ZO(at)) * Math.Sin(angB1)
-                            If angB1 = 0.7853981633974475 Then B4 = Aa1 + Rad(ZO(at))
+                            If angB1 = 0.7853981633974475 Then B4 = Aa1 + Math.Sign(yss - Aa1) * Rad(ZO(at))
                             Dim angB2 As Double
                             If xcc - A1 = 0 Then
                                 angB2 = 0.7853981633974475
@@ -363,7 +363,7 @@ Partial Public Class Form1
                                 angB1 = Math.Atan((Aa1 - yss) / distanciaDoCentro)
                             End If
                             Dim B4 As Double = Aa1 - Rad(ZO(at)) * Math.Sin(angB1)
-                            If angB1 = 0.7853981633974475 Then B4 = Aa1 + Rad(ZO(at))
+                            If angB1 = 0.7853981633974475 Then B4 = Aa1 + Math.Sign(yss - Aa1) * Rad(ZO(at))
                             Dim angB2 As Double
                             If xcc - A1 = 0 Then
                                 angB2 = 0.7853981633974475
@@ -439,6 +439,7 @@ Partial Public Class Form1
                 ' disc.
                 If ZO(at) < 10 Then A1 = A1 + 7 Else A1 = A1 + 3
                 gText.DrawString(CStr(ZO(at)), FntA, BbH, A1, Aa1)
+                FntA.Dispose()
             ElseIf LigSymb Then ' desenha simbolo atomo
                 Const fatorDim As Short = 15
                 Dim FntA As New Font("Arial", 12, FontStyle.Bold)
@@ -448,6 +449,7 @@ Partial Public Class Form1
                 ' Same centring rule, by the length of the symbol.
                 If Len(Sy(ZO(at))) = 1 Then A1 = A1 + 7 Else A1 = A1 + 3
                 gText.DrawString(Sy(ZO(at)), FntA, BbH, A1, Aa1)
+                FntA.Dispose()
             End If
             ' Independent of LigNumb and LigSymb. The number goes at the top-right corner of the
             ' sphere's bounding box, beside the atom.
@@ -456,8 +458,10 @@ Partial Public Class Form1
                 A1 = xd(ZO(at)) + Rad(ZO(at))
                 Aa1 = yd(ZO(at)) - Rad(ZO(at))
                 gText.DrawString(CStr(ZO(at)), FntA, BbH, A1, Aa1)
+                FntA.Dispose()
             End If
         Next
+        gText.Dispose() : Bb.Dispose() : pn.Dispose() : BbH.Dispose()
         ' Runs in both modes, also when drawing into CpyHRBitmap.
         PictureBox1.Refresh()
     End Sub

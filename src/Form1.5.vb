@@ -17,7 +17,8 @@ Partial Public Class Form1
         For i = 1 To NAtom
             xd0 = xd(i) - PictureBox1.Width / 2
             yd0 = PictureBox1.Height / 2 - yd(i)
-            ' An atom at the exact centre has no defined angle and skips the rotation maths.
+            ' An atom at the exact centre has no defined angle and skips the rotation maths; it
+            ' stays at the centre.
             If xd0 <> 0 Then
                 ' Atan returns only -π/2..π/2, so π is added for negative x. Example: x = -1, y =
                 ' 1 gives -π/4 + π = 3π/4.
@@ -28,6 +29,7 @@ Partial Public Class Form1
             ElseIf yd0 < 0 Then
                 theta = 3 * Math.PI / 2
             Else
+                r = 0 : yd1 = 0
                 GoTo next1
             End If
             ' Brings the angle into 0..2π.
@@ -78,6 +80,7 @@ next1:
             ElseIf zd0 < 0 Then
                 theta = 3 * Math.PI / 2
             Else
+                r = 0 : zd1 = 0
                 GoTo next1
             End If
             If theta < 0 Then theta = 2 * Math.PI + theta
@@ -124,7 +127,8 @@ next1:
             ElseIf yd0 < 0 Then
                 theta = 3 * Math.PI / 2
             Else
-                Exit Sub
+                r = 0 : yd1 = 0
+                GoTo next1
             End If
             If theta < 0 Then theta = 2 * Math.PI + theta
             cd = theta + cn
@@ -140,6 +144,7 @@ next1:
                     yd1 = -Math.Sqrt(Math.Pow(yd0, 2) + Math.Pow(zd0, 2))
                 End If
             End If
+next1:
             zd(i) = PictureBox1.Width / 2 - r
             yd(i) = PictureBox1.Height / 2 - yd1
         Next

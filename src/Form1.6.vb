@@ -256,6 +256,9 @@ Partial Public Class Form1
             ' expression below is arccos(AA), so Dih1 is that bond angle in radians, between 0 and
             ' pi.
             AA = (dst(3, 4) + dst(2, 3) - dst(2, 4)) / (2 * DSQ(3, 4) * DSQ(2, 3))
+            ' Three atoms in a line may round AA to just below -1, where the Sqrt term has no value;
+            ' it is taken as -1, an angle of pi.
+            If AA < -1 Then AA = -1
             Do
                 ' At AA = 1 (B, C and D collinear) the Sqrt term is zero, so the division would
                 ' fail. AA is nudged down by one part in 10^7 until it drops below 1, which gives
@@ -273,6 +276,7 @@ Partial Public Class Form1
             dCD = DSQ(3, 4) * Math.Sin(3.14159265358979 - Dih1)
             DdAC = DSQ(3, 4) * Math.Cos(3.14159265358979 - Dih1)
             AA = (dst(1, 2) + dst(2, 3) - dst(1, 3)) / (2 * DSQ(1, 2) * DSQ(2, 3))
+            If AA < -1 Then AA = -1
             Do
                 If AA < 1 Then
                     Dih2 = Math.Atan(-AA / Math.Sqrt(-AA * AA + 1)) + 2 * Math.Atan(1)
@@ -293,6 +297,7 @@ Partial Public Class Form1
             ' 4 and AA = (1 + 1 - 4)/2 = -1, which is 180 degrees. With D=(1,1,0), AA = 1, which
             ' is about 0 degrees.
             AA = (dAB ^ 2 + dCD ^ 2 - DdAC) / (2 * dAB * dCD)
+            If AA < -1 Then AA = -1
             Do
                 If AA < 1 Then
                     Dih3 = Math.Atan(-AA / Math.Sqrt(-AA * AA + 1)) + 2 * Math.Atan(1)

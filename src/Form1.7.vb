@@ -49,6 +49,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label9.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -56,6 +57,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label11.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -63,6 +65,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label12.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -70,6 +73,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label13.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -77,6 +81,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label14.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -84,6 +89,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label15.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -91,6 +97,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label16.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -98,6 +105,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label17.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -105,6 +113,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label18.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -112,6 +121,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label19.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -119,6 +129,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label20.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -126,6 +137,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label21.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -133,6 +145,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label22.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -140,12 +153,14 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label23.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
     Private Sub Label24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label24.Click
         PictureBox1.BackColor = Label24.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -153,6 +168,7 @@ Partial Public Class Form1
         PictureBox1.BackColor = Label25.BackColor
         Dim gr As Graphics = Graphics.FromImage(MainBitmap)
         gr.Clear(PictureBox1.BackColor)
+        gr.Dispose()
         DisplayStructure()
     End Sub
 
@@ -160,6 +176,9 @@ Partial Public Class Form1
         ' A count from 1 to 9 keeps the current axis and run length. A new axis and a new run
         ' length are drawn only when the count is outside 1 to 9 and has reached the length stored
         ' in Label100.
+        ' The timer rests while the run goes on, so a tick taken by DoEvents below does not start
+        ' a run inside this one; it goes on again after the run while Rando is set.
+        Timer2.Enabled = False
         If (NExternal < 10) And (NExternal > 0) Then
         ElseIf NExternal >= Val(Label100.Text) Then
             Application.DoEvents()
@@ -199,6 +218,7 @@ Partial Public Class Form1
 
             Application.DoEvents()
         Loop
+        Timer2.Enabled = Rando
     End Sub
 
     Private Sub Timer4_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
@@ -349,6 +369,7 @@ Partial Public Class Form1
             ' of 30 gives a 26 pixel ellipse at (1, 1).
             grOne(ind).DrawEllipse(hPen(ind), 1, 1, TamAt(ind) - 4, TamAt(ind) - 4)
             grOne(ind).FillEllipse(hBrush(ind), 1, 1, TamAt(ind) - 4, TamAt(ind) - 4)
+            grOne(ind).Dispose()
             PictureBox2(ind).Image = BitMapinho(ind)
         Next
 
@@ -428,6 +449,7 @@ Partial Public Class Form1
 
             grOne(ind).DrawEllipse(hPen(ind), 1, 1, TamAt(ind) - 4, TamAt(ind) - 4)
             grOne(ind).FillEllipse(hBrush(ind), 1, 1, TamAt(ind) - 4, TamAt(ind) - 4)
+            grOne(ind).Dispose()
             PictureBox2(ind).Image = BitMapinho(ind)
         Next
 

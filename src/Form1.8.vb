@@ -134,7 +134,7 @@ Partial Public Class Form1
         RandoBef = Rando
         ' Animation is stopped while the dialog is open, and the earlier state is kept in
         ' RandoBef.
-        If Rando Then Rando = False
+        If Rando Then ToolStripButton10_Click(sender, e)
         SaveFileDialog1.Filter = "Text files (*.txt)|*.txt|Files from this program (*.dmx)|*.dmx|All files (*.*)|*.*"
         ' FilterIndex is 1-based, so this selects the .dmx filter.
         SaveFileDialog1.FilterIndex = 2
@@ -142,13 +142,13 @@ Partial Public Class Form1
         SaveFileDialog1.FileName = ""
         SaveFileDialog1.ShowDialog()
         If SaveFileDialog1.FileName <> "" Then
-            SaveFileDialog1.InitialDirectory = SaveFileDialog1.RestoreDirectory
+            SaveFileDialog1.InitialDirectory = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
             SaveStruct()
-            ' ToolStripButton10_Click is called only after a save, and only if animation was
-            ' running before.
-            If RandoBef Then
-                ToolStripButton10_Click(sender, e)
-            End If
+        End If
+        ' ToolStripButton10_Click is called after a save or a cancelled dialog, and only if
+        ' animation was running before.
+        If RandoBef Then
+            ToolStripButton10_Click(sender, e)
         End If
     End Sub
 

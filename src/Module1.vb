@@ -317,6 +317,7 @@ Module Module1
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
         g.DrawEllipse(pn, 0, 0, 2 * Raio, 2 * Raio)
+        g.Dispose() : pn.Dispose()
 
 
     End Sub
@@ -400,6 +401,7 @@ Module Module1
         ' the upper-left quarter, 270 to 360 the upper-right, 0 to 90 the lower-right and 90 to
         ' 180 the lower-left.
         gr.DrawArc(pn, 0, 0, 2 * Raio, 2 * Raio, 180, 90)
+        pn.Dispose()
 
         'smallest brightening
         Ra = CShort(Raio * 1.5)
@@ -430,6 +432,7 @@ Module Module1
 
         pn = New Pen(ColorTranslator.FromOle(RGB(R, G, B)), 1)
         gr.DrawArc(pn, 0, 0, 2 * Raio, 2 * Raio, 270, 90)
+        pn.Dispose()
 
 
         'smaller dark
@@ -451,6 +454,7 @@ Module Module1
 
         pn = New Pen(ColorTranslator.FromOle(RGB(R, G, B)), 1)
         gr.DrawArc(pn, 0, 0, 2 * Raio, 2 * Raio, 0, 90)
+        pn.Dispose()
 
         'medium dark
 
@@ -473,6 +477,8 @@ Module Module1
 
         pn = New Pen(ColorTranslator.FromOle(RGB(R, G, B)), 1)
         gr.DrawArc(pn, 0, 0, 2 * Raio, 2 * Raio, 90, 90)
+        pn.Dispose()
+        gr.Dispose()
 
 
 
@@ -503,6 +509,7 @@ Module Module1
         ' Draws the sphere cached by SombraAt for this Index, with its top-left corner at CX, CY.
         ' SombraAt must have run for that Index first.
         ToDrawGraph.DrawImage(BitMapinho(Index), CSng(CX), CSng(CY))
+        ToDrawGraph.Dispose()
 
     End Sub
 

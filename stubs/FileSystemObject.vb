@@ -1,6 +1,7 @@
 ' Stand-in for Scripting.FileSystemObject, the Windows scripting runtime that SaveStructCEI reaches
 ' through CreateObject and that is not to be had here. CreateObject finds this class by its ProgId.
-' It holds only what SaveStructCEI calls: OpenTextFile and the WriteLine of the stream it returns.
+' It holds only what SaveStructCEI calls: OpenTextFile and the WriteLine and Close of the stream it
+' returns.
 <System.Runtime.InteropServices.ProgId("Scripting.FileSystemObject")> _
 Public Class FileSystemObject
 
@@ -18,15 +19,13 @@ Public Class FileSystemObject
 End Class
 
 ''' <summary>
-''' The stream that OpenTextFile returns. SaveStructCEI never closes it, so each line is flushed to
-''' the file as it is written.
+''' The stream that OpenTextFile returns; Close writes out what is left and releases the file.
 ''' </summary>
 Public Class TextStream
     Private Escritor As System.IO.StreamWriter
 
     Public Sub New(ByVal Escritor As System.IO.StreamWriter)
         Me.Escritor = Escritor
-        Me.Escritor.AutoFlush = True
     End Sub
 
     Public Sub WriteLine(ByVal Text As String)
@@ -35,6 +34,10 @@ Public Class TextStream
 
     Public Sub WriteLine()
         Escritor.WriteLine()
+    End Sub
+
+    Public Sub Close()
+        Escritor.Close()
     End Sub
 
 End Class

@@ -128,6 +128,9 @@ Public Class ArquivoTests
         Assert.Equal("NAtom = 47", Linhas(0))
         Assert.Contains("Sy(1) = ""C""", Linhas)
         Assert.Equal(47, Linhas.Count(Function(l) l.StartsWith("xc(")))
+        ' The file is closed: nothing holds it open.
+        Using New FileStream(Temp("estrutura.txt"), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
     End Sub
 
 End Class

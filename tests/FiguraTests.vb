@@ -5,17 +5,20 @@ Imports WindowsApplication1
 
 Public Class FiguraTests
 
-    <Fact>
-    Sub PictureIsSavedAsPng()
-        File.Delete(Temp("figura.png"))
+    <Theory>
+    <InlineData(3, "figura.png")>
+    <InlineData(5, "todos.png")>
+    Sub PictureIsSavedAsPng(ByVal Filtro As Integer, ByVal Nome As String)
+        ' Filter 3 is PNG; under filter 5, All files, the extension typed gives the format.
+        File.Delete(Temp(Nome))
         NaJanela(Sub()
                      Reiniciar()
                      Dim Fechar As New Timer With {.Interval = 300, .Enabled = True}
                      AddHandler Fechar.Tick, Sub()
                                                  For Each Janela As Form In Application.OpenForms.Cast(Of Form).ToList()
                                                      If Janela.Modal Then
-                                                         F.SaveFileDialog1.FileName = Temp("figura.png")
-                                                         F.SaveFileDialog1.FilterIndex = 3
+                                                         F.SaveFileDialog1.FileName = Temp(Nome)
+                                                         F.SaveFileDialog1.FilterIndex = Filtro
                                                          Janela.DialogResult = DialogResult.OK
                                                      End If
                                                  Next
@@ -23,7 +26,7 @@ Public Class FiguraTests
                      F.SavePictureAsToolStripMenuItem.PerformClick()
                      Fechar.Dispose()
                  End Sub)
-        Using Figura = Drawing.Image.FromFile(Temp("figura.png"))
+        Using Figura = Drawing.Image.FromFile(Temp(Nome))
             Assert.Equal(Drawing.Imaging.ImageFormat.Png.Guid, Figura.RawFormat.Guid)
             Assert.Equal(590, Figura.Width)
         End Using

@@ -102,6 +102,28 @@ Public Class GiroTests
                      Disparar(F.PictureBox1, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
                      Assert.Equal(Cheio * 1.05, Distancia(1, 2), 2)
                      Assert.Equal(105, Val(F.ToolStripButton26.Text), 3)
+                     ' A picture less tall than wide centres the structure on its own height.
+                     F.PictureBox1.Height = 400
+                     Reiniciar()
+                     Dim y = Tela("yd").Skip(1)
+                     F.PictureBox1.Height = 590
+                     Assert.Equal(200, (y.Min() + y.Max()) / 2, 1)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Sub AtomAtTheCentreStaysThereWhileTheOthersTurn()
+        NaJanela(Sub()
+                     Reiniciar()
+                     For Each Botao In {F.ToolStripButton4, F.ToolStripButton6, F.ToolStripButton8}
+                         For Each Nome In {"xd", "yd", "zd"}
+                             CType(Campo(Nome), Single())(5) = 295
+                         Next
+                         Dim Ultimo = {Tela("xd")(47), Tela("yd")(47), Tela("zd")(47)}
+                         Premir(Botao)
+                         Assert.Equal({295.0!, 295.0!, 295.0!}, {Tela("xd")(5), Tela("yd")(5), Tela("zd")(5)})
+                         Assert.NotEqual(Ultimo, {Tela("xd")(47), Tela("yd")(47), Tela("zd")(47)})
+                     Next
                  End Sub)
     End Sub
 

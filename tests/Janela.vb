@@ -36,7 +36,8 @@ Module Janela
                      End Try
                      Feito.Set()
                  End Sub)
-        Feito.Wait()
+        ' A step that never ends (a hang) fails the test instead of holding the whole run.
+        Assert.True(Feito.Wait(TimeSpan.FromMinutes(2)), "the step did not end")
         If Erro IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Erro).Throw()
     End Sub
 

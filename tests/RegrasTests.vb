@@ -24,6 +24,12 @@ Public Class RegrasTests
                      Assert.Equal(90, Diedro(0, 1), 3)
                      Assert.Equal(180, Diedro(-1, 0), 3)
                      Assert.Equal(0, Diedro(1, 0), 1)
+                     ' A, B and C in a line, where the cosine at B rounds to just below -1: the angle is still one.
+                     Definir("xc", New Single() {0, -0.4409!, 1.4871!, 2.8811!, 3.2!})
+                     Definir("yc", New Single() {0, 0, 0, 0, 1})
+                     Definir("zc", New Single(4) {})
+                     F.DihAngleCalc()
+                     Assert.InRange(CType(Campo("DhA"), Double())(1), 0, 180.001)
                      Reiniciar()
                  End Sub)
     End Sub
@@ -43,6 +49,11 @@ Public Class RegrasTests
                      Assert.Equal(1, NSB(1)) : Assert.Equal(3, WSB(1, 1))
                      Assert.Equal(0, NDB(1))
                      Assert.Equal(1, CInt(Campo("ntda")))
+                     ' The triple bond lies level on screen; its outer lines are drawn above and below it.
+                     Dim xd = CType(Campo("xd"), Single()), yd = CType(Campo("yd"), Single())
+                     Dim Fundo = F.PictureBox1.BackColor.ToArgb(), xm = CInt((xd(1) + xd(2)) / 2)
+                     Assert.NotEqual(Fundo, MainBitmap.GetPixel(xm, CInt(yd(1)) - DistSepTripla).ToArgb())
+                     Assert.NotEqual(Fundo, MainBitmap.GetPixel(xm, CInt(yd(1)) + DistSepTripla).ToArgb())
                  End Sub)
     End Sub
 
