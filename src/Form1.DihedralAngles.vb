@@ -273,8 +273,8 @@ Partial Public Class Form1
             Loop
             ' dCD is the perpendicular distance of D from the B-C line. DdAC is how far D's foot
             ' on that line lies beyond C.
-            dCD = DSQ(3, 4) * Math.Sin(3.14159265358979 - Dih1)
-            DdAC = DSQ(3, 4) * Math.Cos(3.14159265358979 - Dih1)
+            dCD = DSQ(3, 4) * Math.Sin(pi - Dih1)
+            DdAC = DSQ(3, 4) * Math.Cos(pi - Dih1)
             AA = (dst(1, 2) + dst(2, 3) - dst(1, 3)) / (2 * DSQ(1, 2) * DSQ(2, 3))
             If AA < -1 Then AA = -1
             Do
@@ -287,8 +287,8 @@ Partial Public Class Form1
             Loop
             ' The same projection for A: dAB is its distance from the B-C line, and DdAB is how
             ' far its foot lies beyond B.
-            dAB = DSQ(1, 2) * Math.Sin(3.14159265358979 - Dih2)
-            DdAB = DSQ(1, 2) * Math.Cos(3.14159265358979 - Dih2)
+            dAB = DSQ(1, 2) * Math.Sin(pi - Dih2)
+            DdAB = DSQ(1, 2) * Math.Cos(pi - Dih2)
             DdBC = DdAC + DSQ(2, 3) + DdAB
             DdAC = dst(1, 4) - DdBC ^ 2
             ' Law of cosines across the B-C axis. DdAC now holds the squared distance between A
@@ -308,7 +308,7 @@ Partial Public Class Form1
             Loop
             ' Arccos only yields 0 to pi, so the stored dihedral is unsigned, from 0 to 180
             ' degrees.
-            DhA(NS1) = Dih3 * 180 / 3.14159265358979
+            DhA(NS1) = Dih3 * 180 / pi
         Next NS1
 
         Form2.DataGridView2.Rows.Clear()
@@ -400,8 +400,8 @@ Partial Public Class Form1
         ' Left button steps 9 degrees (pi/20), right button 2.5 degrees (pi/72). Shift divides the
         ' step by 5, giving 1.8 or 0.5 degrees. The old step and Rando are saved and Timer2 is
         ' paused.
-        thetazero = 3.14159265358979 / 20
-        If e.Button = MouseButtons.Right Then thetazero = 3.14159265358979 / 72
+        thetazero = pi / 20
+        If e.Button = MouseButtons.Right Then thetazero = pi / 72
         If Key = 1 Then thetazero = thetazero / 5
         Randotemp = Rando
         Rando = False
@@ -429,8 +429,8 @@ Partial Public Class Form1
         Timer4.Enabled = True
         Timer2.Enabled = False
         thetazerotemp = thetazero
-        thetazero = 3.14159265358979 / 20
-        If e.Button = MouseButtons.Right Then thetazero = 3.14159265358979 / 72
+        thetazero = pi / 20
+        If e.Button = MouseButtons.Right Then thetazero = pi / 72
         If Key = 1 Then thetazero = thetazero / 5
         Randotemp = Rando
         Rando = False
@@ -455,8 +455,8 @@ Partial Public Class Form1
         Timer4.Enabled = True
         Timer2.Enabled = False
         thetazerotemp = thetazero
-        thetazero = 3.14159265358979 / 20
-        If e.Button = MouseButtons.Right Then thetazero = 3.14159265358979 / 72
+        thetazero = pi / 20
+        If e.Button = MouseButtons.Right Then thetazero = pi / 72
         If Key = 1 Then thetazero = thetazero / 5
         Randotemp = Rando
         Rando = False
@@ -481,8 +481,8 @@ Partial Public Class Form1
         Timer4.Enabled = True
         Timer2.Enabled = False
         thetazerotemp = thetazero
-        thetazero = 3.14159265358979 / 20
-        If e.Button = MouseButtons.Right Then thetazero = 3.14159265358979 / 72
+        thetazero = pi / 20
+        If e.Button = MouseButtons.Right Then thetazero = pi / 72
         If Key = 1 Then thetazero = thetazero / 5
         Randotemp = Rando
         Rando = False
@@ -509,8 +509,8 @@ Partial Public Class Form1
         Timer4.Enabled = True
         Timer2.Enabled = False
         thetazerotemp = thetazero
-        thetazero = 3.14159265358979 / 20
-        If e.Button = MouseButtons.Right Then thetazero = 3.14159265358979 / 72
+        thetazero = pi / 20
+        If e.Button = MouseButtons.Right Then thetazero = pi / 72
         If Key = 1 Then thetazero = thetazero / 5
         Randotemp = Rando
         Rando = False
@@ -535,8 +535,8 @@ Partial Public Class Form1
         Timer4.Enabled = True
         Timer2.Enabled = False
         thetazerotemp = thetazero
-        thetazero = 3.14159265358979 / 20
-        If e.Button = MouseButtons.Right Then thetazero = 3.14159265358979 / 72
+        thetazero = pi / 20
+        If e.Button = MouseButtons.Right Then thetazero = pi / 72
         If Key = 1 Then thetazero = thetazero / 5
         Randotemp = Rando
         Rando = False

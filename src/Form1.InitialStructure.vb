@@ -28,7 +28,7 @@ Partial Public Class Form1
         DispAdd(3) = 700.403!
 
         'Sfer-Njob = Mak-Sfer
-        AtSizMult = 0.13!
+        AtSizMult = AtSizMultDefault
 
         ' Arrays are used from index 1, and element 0 stays unused. Each ReDim must come before
         ' any assignment to its array.

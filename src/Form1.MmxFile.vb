@@ -182,7 +182,7 @@ Continua:
         ' All three ReDims belong to the If, so when FromDmx is set the existing symbols and radii
         ' are kept.
         If Not FromDmx Then ReDim Sy(NAtom) : ReDim Rad(NAtom) : ReDim RadOrig(NAtom)
-        If AtSizMult = 0 Then AtSizMult = 0.13
+        If AtSizMult = 0 Then AtSizMult = AtSizMultDefault
         ' These start values assume every coordinate lies between -100 and 1000.
         xmax = -100 : ymax = -100 : zmax = -100 : xmin = 1000 : ymin = 1000 : zmin = 1000
         DataGridView1.Rows.Clear()

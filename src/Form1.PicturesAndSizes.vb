@@ -560,7 +560,7 @@ Partial Public Class Form1
 
     Private Sub DefaultValue13ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultValue13ToolStripMenuItem.Click
         Dim I As Integer
-        AtSizMult = 0.13
+        AtSizMult = AtSizMultDefault
 
         ToolStripLabel2.Text = Int(AtSizMult * 100)
         DesenhaAtSombrBase()
@@ -599,11 +599,11 @@ Partial Public Class Form1
 
     Private Sub ToolStripButton23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton23.Click
         ' The new spacing is seen only at the next DisplayStructure.
-        DistSepDupla = 8
+        DistSepDupla = DistSepDuplaDefault
     End Sub
 
     Private Sub ToolStripButton24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton24.Click
-        DistSepTripla = 14
+        DistSepTripla = DistSepTriplaDefault
     End Sub
 
     Private Sub ToolStripButton14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton14.Click

@@ -19,7 +19,7 @@ Partial Public Class Form1
         ' Each Rad value below equals RadOrig × AtSizMult, rounded: carbon 170 × 0.13 = 22.1 → 22,
         ' oxygen 140 × 0.13 = 18.2 → 18, hydrogen 100 × 0.13 = 13. Rad is written as a literal, so
         ' changing this factor does not change those values.
-        AtSizMult = 0.13
+        AtSizMult = AtSizMultDefault
         ' Equals the number of filled ColNE and RadNE entries, 1 to 13.
         ImgDatIndexMax = 13
         ' ReDim without Preserve zeroes each array, and Sy elements start as Nothing. Sizing to

@@ -13,7 +13,7 @@ Partial Public Class Form1
         DispAdd(1) = 440.5
         DispAdd(2) = 440.5
         DispAdd(3) = 440.5
-        AtSizMult = 0.13
+        AtSizMult = AtSizMultDefault
         ' The ImgDatIndex values used below are 0, 1, 2, 11, 13 and 14, all within 0 to
         ' ImgDatIndexMax.
         ImgDatIndexMax = 15
