@@ -134,9 +134,9 @@ Partial Public Class Form1
                     Coord = ra * Rad(ZO(at)) / (Rad(ZO(at)) + Rad(WSB(ZO(at), i)))
                     ' calculando a coordenada do ponto de contato da ligação com o circulo do atomo MENOR
                     If A1 < xcc Then
-                        xss = A1 + CSng(Coord)
+                        xss = A1 + Coord
                     ElseIf xcc < A1 Then
-                        xss = A1 - CSng(Coord)
+                        xss = A1 - Coord
                     Else
                         xss = A1
                     End If
@@ -144,9 +144,9 @@ Partial Public Class Form1
                     Coord = ra * Rad(ZO(at)) / (Rad(ZO(at)) + Rad(WSB(ZO(at), i)))
                     ' Calculando a coordenada Y do ponto de contato da ligação com o circulo do atomo MENOR
                     If Aa1 < yss Then
-                        yy = Aa1 + CSng(Coord)
+                        yy = Aa1 + Coord
                     ElseIf yss < Aa1 Then
-                        yy = Aa1 - CSng(Coord)
+                        yy = Aa1 - Coord
                     Else
                         yy = Aa1
                     End If
@@ -221,9 +221,9 @@ Partial Public Class Form1
                     Coord = ra * Rad(ZO(at)) / (Rad(ZO(at)) + Rad(WDB(ZO(at), i)))
                     ' calculando a coordenada do ponto de contato da ligação com o circulo do atomo MENOR
                     If A1 < xcc Then
-                        xss = A1 + CSng(Coord)
+                        xss = A1 + Coord
                     ElseIf xcc < A1 Then
-                        xss = A1 - CSng(Coord)
+                        xss = A1 - Coord
                     Else
                         xss = A1
                     End If
@@ -231,9 +231,9 @@ Partial Public Class Form1
                     Coord = ra * Rad(ZO(at)) / (Rad(ZO(at)) + Rad(WDB(ZO(at), i)))
                     ' Calculando a coordenada Y do ponto de contato da ligação com o circulo do atomo MENOR
                     If Aa1 < yss Then
-                        yy = Aa1 + CSng(Coord)
+                        yy = Aa1 + Coord
                     ElseIf yss < Aa1 Then
-                        yy = Aa1 - CSng(Coord)
+                        yy = Aa1 - Coord
                     Else
                         yy = Aa1
                     End If
@@ -242,7 +242,7 @@ Partial Public Class Form1
                     ' -3.2, e = -2.4. A bond vertical on screen gives mDB = 0 and a purely
                     ' horizontal offset of t.
                     Dim mDB As Double = (xcc - A1) / (Aa1 - yss)
-                    t = CSng(DistSepDupla)
+                    t = DistSepDupla
                     w = CSng(-Math.Sqrt((t ^ 2) / (1 + (mDB ^ 2))))
                     e = CSng(w * mDB)
                     ' A bond level on screen has no finite slope (w * mDB gives NaN); its lines go above and below it.
@@ -326,9 +326,9 @@ Partial Public Class Form1
                     Coord = ra * Rad(ZO(at)) / (Rad(ZO(at)) + Rad(WTB(ZO(at), i)))
                     ' calculando a coordenada do ponto de contato da ligação com o circulo do atomo MENOR
                     If A1 < xcc Then
-                        xss = A1 + CSng(Coord)
+                        xss = A1 + Coord
                     ElseIf xcc < A1 Then
-                        xss = A1 - CSng(Coord)
+                        xss = A1 - Coord
                     Else
                         xss = A1
                     End If
@@ -336,16 +336,16 @@ Partial Public Class Form1
                     Coord = ra * Rad(ZO(at)) / (Rad(ZO(at)) + Rad(WTB(ZO(at), i)))
                     ' Calculando a coordenada Y do ponto de contato da ligação com o circulo do atomo MENOR
                     If Aa1 < yss Then
-                        yy = Aa1 + CSng(Coord)
+                        yy = Aa1 + Coord
                     ElseIf yss < Aa1 Then
-                        yy = Aa1 - CSng(Coord)
+                        yy = Aa1 - Coord
                     Else
                         yy = Aa1
                     End If
                     ' Same perpendicular offset as for double bonds, with DistSepTripla as its
                     ' length; the third line runs through the centres.
                     Dim mDB As Double = (xcc - A1) / (Aa1 - yss)
-                    t = CSng(DistSepTripla)
+                    t = DistSepTripla
                     w = CSng(-Math.Sqrt((t ^ 2) / (1 + (mDB ^ 2))))
                     e = CSng(w * mDB)
                     ' A bond level on screen has no finite slope (w * mDB gives NaN); its lines go above and below it.

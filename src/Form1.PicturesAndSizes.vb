@@ -154,7 +154,7 @@ Partial Public Class Form1
         If SaveFileDialog1.FileName <> "" Then
             SaveFileDialog1.AddExtension = True
 
-            filename = CStr(SaveFileDialog1.FileName)
+            filename = SaveFileDialog1.FileName
 
             myStream = CType(SaveFileDialog1.OpenFile(), FileStream)
 
@@ -347,7 +347,7 @@ Partial Public Class Form1
 
             Dim filename As String
 
-            filename = CStr(SaveFileDialog1.FileName)
+            filename = SaveFileDialog1.FileName
 
             myStream = CType(SaveFileDialog1.OpenFile(), FileStream)
 
@@ -383,7 +383,7 @@ Partial Public Class Form1
     Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
         'Increase linewidth
         LWidth = CShort(LWidth * 1.2)
-        ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+        ToolStripLabel1.Text = "Bond Width: " & LWidth
         DesenhaAtSombrBase()
         DisplayStructure()
     End Sub
@@ -397,7 +397,7 @@ Partial Public Class Form1
         ' buttons reach.
         LWidth = CShort(LWidth / 1.2)
         If LWidth < 3 Then LWidth = LW
-        ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+        ToolStripLabel1.Text = "Bond Width: " & LWidth
         DesenhaAtSombrBase()
         DisplayStructure()
     End Sub
@@ -405,7 +405,7 @@ Partial Public Class Form1
     Private Sub IncreaseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IncreaseToolStripMenuItem1.Click
         'Increase linewidth
         LWidth = CShort(LWidth * 1.2)
-        ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+        ToolStripLabel1.Text = "Bond Width: " & LWidth
         DesenhaAtSombrBase()
         DisplayStructure()
     End Sub
@@ -416,7 +416,7 @@ Partial Public Class Form1
         LW = LWidth
         LWidth = CShort(LWidth / 1.2)
         If LWidth < 3 Then LWidth = LW
-        ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+        ToolStripLabel1.Text = "Bond Width: " & LWidth
         DesenhaAtSombrBase()
         DisplayStructure()
     End Sub
@@ -424,7 +424,7 @@ Partial Public Class Form1
     Private Sub DefaultValue10ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultValue10ToolStripMenuItem.Click
         'Default Value
         LWidth = 10
-        ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+        ToolStripLabel1.Text = "Bond Width: " & LWidth
         DesenhaAtSombrBase()
         DisplayStructure()
     End Sub
@@ -439,7 +439,7 @@ Partial Public Class Form1
             If Val(ToolStripTextBox1.Text) > 2 And Val(ToolStripTextBox1.Text) < 60 Then
 
                 LWidth = CShort(Val(ToolStripTextBox1.Text))
-                ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+                ToolStripLabel1.Text = "Bond Width: " & LWidth
 
                 DesenhaAtSombrBase()
                 DisplayStructure()
@@ -456,7 +456,7 @@ Partial Public Class Form1
         ' handler repeats the same step.
         If Val(ToolStripTextBox1.Text) > 2 And Val(ToolStripTextBox1.Text) < 60 Then
             LWidth = CShort(Val(ToolStripTextBox1.Text))
-            ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+            ToolStripLabel1.Text = "Bond Width: " & LWidth
             DesenhaAtSombrBase()
             DisplayStructure()
         End If

@@ -6,7 +6,7 @@ Partial Public Class Form1
     ''' to polar form, adds the step, converts back and redraws.
     ''' </summary>
     Public Sub RotXY(ByRef u As Short)
-        Dim yd1, xd1, yd0, xd0, r, theta, cn, cd As Double
+        Dim yd1, yd0, xd0, r, theta, cn, cd As Double
         Dim i As Short
 
         'YD0 e XD0 são (yd, xd) de i (Input)
@@ -61,7 +61,7 @@ next1:
     End Sub
 
     Public Sub RotXZ(ByRef u As Short)
-        Dim zd1, xd1, zd0, xd0, r, theta, cn, cd As Double
+        Dim zd1, zd0, xd0, r, theta, cn, cd As Double
         Dim i As Short
 
         'ZD0 e XD0 são (zd,xd) de i (Input)
@@ -107,7 +107,7 @@ next1:
     End Sub
 
     Public Sub RotYZ(ByRef u As Short)
-        Dim zd1, yd1, zd0, yd0, r, theta, cn, cd As Double
+        Dim yd1, zd0, yd0, r, theta, cn, cd As Double
         Dim i As Short
 
         'ZD0 e YD0 são (zd,yd) de i (Input)

@@ -20,7 +20,7 @@ Partial Public Class Form1
         DistSepDupla = DistSepDuplaDefault
         DistSepTripla = DistSepTriplaDefault
         thetazero = Math.PI / 20
-        ToolStripLabel1.Text = "Bond Width: " & CInt(LWidth)
+        ToolStripLabel1.Text = "Bond Width: " & LWidth
         ToolStripLabel2.Text = Int(AtSizMult * 100)
 
         MainBitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)

@@ -188,13 +188,10 @@ Module Module1
         Dim Y3 As Short
 
 
-        Dim ComparR, ComparG, ComparB As Short
 
         Dim my_Bitmap As Bitmap
-        Dim BitMapTemp As Bitmap
 
         my_Bitmap = CType(MyBitmap, Bitmap)
-        BitMapTemp = New Bitmap(2 * Raio, 2 * Raio)
 
         BitMapinho(Index) = New Bitmap(2 * Raio, 2 * Raio)
 
@@ -231,7 +228,6 @@ Module Module1
         Dim maxY As Short
         Dim maxX As Short
 
-        Dim MyPoint As Integer
 
 
         minY = CShort(Y2 - Raio)
@@ -239,7 +235,6 @@ Module Module1
         minX = CShort(X2 - Raio)
         maxX = CShort(X2 + Raio)
 
-        MyPoint = 0
         ' The rim arcs are drawn before the fill, and the fill below only repaints pixels strictly
         ' inside the radius. The arcs on the edge therefore survive, and the corners outside the
         ' circle keep the new bitmap's transparent pixels.
@@ -249,7 +244,6 @@ Module Module1
 
         For iY = minY To maxY
             For iX = minX To maxX
-                MyPoint = MyPoint + 1
 
                 DistCenterReal = CShort(X2 - iX)
                 DistCenterBrilho = CShort(Y2 - iY)
@@ -300,7 +294,7 @@ Module Module1
 
         BitMapinho(Index) = CType(MyBitmap, Bitmap)
         ' PictureBox2 is indexed one higher than BitMapinho.
-        Form1.PictureBox2(Index + 1).Image = CType(BitMapinho(Index), Image)
+        Form1.PictureBox2(Index + 1).Image = BitMapinho(Index)
 
 
     End Sub
@@ -351,7 +345,6 @@ Module Module1
         Dim DistCenterReal As Short
         Dim DistCenterBrilho As Short
         Dim DistVreal As Short
-        Dim DistVbrilho As Double
 
         Dim R As Short
         Dim G As Short
@@ -368,7 +361,6 @@ Module Module1
         Dim RR As Short
         Dim GG As Short
         Dim BB As Short
-        Dim DDDarkS1 As Color
 
         minY = CShort(Y2 - Raio)
         maxY = CShort(Y2 + Raio)
@@ -392,9 +384,9 @@ Module Module1
         If B < 0 Then B = 0
 
 
-        RR = CShort(R)
-        GG = CShort(G)
-        BB = CShort(B)
+        RR = R
+        GG = G
+        BB = B
 
         pn = New Pen(ColorTranslator.FromOle(RGB(R, G, B)), 1)
         ' GDI+ angles run clockwise from the positive x axis. With y pointing down, 180 to 270 is
